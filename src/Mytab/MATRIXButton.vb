@@ -374,7 +374,7 @@ Namespace Mytab
                                 g.FillRectangle(gb2, New Rectangle(0, Me.Height / 2, Me.Width, Me.Height / 2))
                                 ' The centre line width scales with height, for example 64 / 50 =
                                 ' 1.28 pixels.
-                                g.DrawLine(New Pen(TColor, Me.Height / 50), 0, Me.Height / 2, Me.Width, Me.Height / 2)
+                                g.DrawLine(New Pen(TColor, Me.Height / 50), 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
                             Case Else
                         End Select
                     End If
