@@ -64,6 +64,7 @@ Namespace Mytab
             Return _mousemove1
         End Get
         Set(ByVal Value As Color)
+            _mousemove1 = Value
             Refresh()
         End Set
     End Property
@@ -72,6 +73,7 @@ Namespace Mytab
             Return _mousemove2
         End Get
         Set(ByVal Value As Color)
+            _mousemove2 = Value
             Refresh()
         End Set
     End Property
@@ -80,6 +82,7 @@ Namespace Mytab
             Return _mousenormal1
         End Get
         Set(ByVal Value As Color)
+            _mousenormal1 = Value
             Refresh()
         End Set
     End Property
@@ -88,6 +91,7 @@ Namespace Mytab
             Return _mousenormal2
         End Get
         Set(ByVal Value As Color)
+            _mousenormal2 = Value
             Refresh()
         End Set
     End Property
@@ -96,6 +100,7 @@ Namespace Mytab
             Return _mousedown1
         End Get
         Set(ByVal Value As Color)
+            _mousedown1 = Value
             Refresh()
         End Set
     End Property
@@ -104,6 +109,7 @@ Namespace Mytab
             Return _mousedown2
         End Get
         Set(ByVal Value As Color)
+            _mousedown2 = Value
             Refresh()
         End Set
     End Property
@@ -176,6 +182,7 @@ Namespace Mytab
             Return _Acover
         End Get
         Set(ByVal Value As Color)
+            _Acover = Value
         End Set
     End Property
     ''設定滑過度
@@ -192,6 +199,7 @@ Namespace Mytab
             If Value < 0 Then
                 Value = 0
             End If
+            _Aalpha = Value
         End Set
     End Property
     ''設定滑過色
@@ -201,6 +209,7 @@ Namespace Mytab
             Return _Hcover
         End Get
         Set(ByVal Value As Color)
+            _Hcover = Value
         End Set
     End Property
 
@@ -218,6 +227,7 @@ Namespace Mytab
             If Value < 0 Then
                 Value = 0
             End If
+            _Halpha = Value
         End Set
     End Property
     ''設定按鈕是否顯示圖片
@@ -243,7 +253,7 @@ Namespace Mytab
         ''不使用OnPaint事件時
         ''新增
         BTNSTATE = xpBTNENUM.Normal
-        xpOnpaint()
+        xpOnpaint(e)
     End Sub
     ''自訂Paint事件 
     Public Function xpOnpaint(Optional ByVal e As System.Windows.Forms.PaintEventArgs = Nothing)

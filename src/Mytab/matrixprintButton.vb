@@ -89,6 +89,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousemove1 = Value
 			Refresh()
 		End Set
 		End Property
@@ -100,6 +101,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousemove2 = Value
 			Refresh()
 		End Set
 		End Property
@@ -111,6 +113,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousenormal1 = Value
 			Refresh()
 		End Set
 		End Property
@@ -122,6 +125,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousenormal2 = Value
 			Refresh()
 		End Set
 		End Property
@@ -133,6 +137,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousedown1 = Value
 			Refresh()
 		End Set
 		End Property
@@ -144,6 +149,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_mousedown2 = Value
 			Refresh()
 		End Set
 		End Property
@@ -201,6 +207,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_Acover = Value
 		End Set
 		End Property
 
@@ -215,6 +222,7 @@ Namespace Mytab
 			If Value < 0 Then
 				Value = 0
 			End If
+			_Aalpha = Value
 		End Set
 		End Property
 
@@ -224,6 +232,7 @@ Namespace Mytab
 		End Get
 		Set(ByVal Value As Color)
 
+			_Hcover = Value
 		End Set
 		End Property
 
@@ -239,6 +248,7 @@ Namespace Mytab
 				Value = 0
 			End If
 
+			_Halpha = Value
 		End Set
 		End Property
 		<Browsable(True)> Property ViewImage() As Boolean
@@ -258,7 +268,7 @@ Namespace Mytab
 			' Every system repaint shows the Normal look. The hover and pressed looks appear only
 			' when the mouse handlers call xpOnpaint.
 			BTNSTATE = xpBTNENUM.Normal
-			xpOnpaint()
+			xpOnpaint(e)
 		End Sub
 		Public Function xpOnpaint(Optional ByVal e As PaintEventArgs = Nothing)
 			Try
