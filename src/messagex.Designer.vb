@@ -113,7 +113,6 @@ Partial Class messagex
         Me.Button1.Size = New System.Drawing.Size(60, 32)
         Me.Button1.TabIndex = 27
         Me.Button1.Text = "Do Not Remove!"
-        Me.Button1.Visible = False
         '
         'messagex
         '

@@ -103,8 +103,8 @@ Public Class messagex
     End Sub
 
     ''' <summary>
-    ''' Button1 is hidden but is the form's CancelButton, so Escape closes the dialog as No when
-    ''' Yes/No is shown and as OK otherwise.
+    ''' Button1 lies below the client area, out of sight, and is the form's CancelButton, so Escape
+    ''' closes the dialog as No when Yes/No is shown and as OK otherwise.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If pbthayir.Visible Then
