@@ -6,7 +6,7 @@ Module Program
         Dim form As New Form With {.Text = "Mytab example", .ClientSize = New Size(620, 330)}
         Dim tabs As New CustomTabControl With {.Dock = DockStyle.Fill, .DisplayManager = CustomTabControl.TabControlDisplayManager.Framework,
             .tab_cap_color1 = Color.White, .tab_cap_color2 = Color.LightSteelBlue, .tab_Sel_color1 = Color.White, .tab_Sel_color2 = Color.Orange}
-        Dim buttons As New TabPage("Page 1"), boxes As New TabPage("Page 2")
+        Dim buttons As New TabPage("Buttons"), boxes As New TabPage("Boxes")
         tabs.TabPages.AddRange({buttons, boxes})
 
         Dim x As Integer = 10
