@@ -44,23 +44,38 @@ Public Class ButtonTests
     End Sub
 
     <Fact>
-    Sub PrintWritesAPngOfTheControlsSizeNamedAfterCaption()
+    Sub PrintWritesAPngOfTheControlsSizeNamedAfterCaptionAndTellsWhetherItSaved()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         Dim before As String = Environment.CurrentDirectory
         IO.Directory.CreateDirectory(folder)
         Environment.CurrentDirectory = folder
         Try
             Dim b As New matrixprintButton With {.Caption = "Test", .btnimage = New Bitmap(8, 8), .Image = SystemIcons.Information.ToBitmap, .Size = New Size(120, 50)}
-            Using form As Form = ShowOnForm(b)
-                b.print()
-            End Using
-            Using png As New Bitmap("D:\Belgelerim\Desktop\COOL SENDER 3.0\ToolBarPicassaTest.png")
-                Assert.Equal(New Size(120, 50), png.Size)
+            Dim plain As New matrixprintButton With {.Caption = "Plain", .Top = 60}
+            Using form As Form = ShowOnForm(b, plain)
+                Assert.True(b.print())
+                Assert.True(plain.print())
+                Using png As New Bitmap("D:\Belgelerim\Desktop\COOL SENDER 3.0\ToolBarPicassaTest.png")
+                    Assert.Equal(New Size(120, 50), png.Size)
+                End Using
+                Assert.True(IO.File.Exists("D:\Belgelerim\Desktop\COOL SENDER 3.0\ToolBarPicassaPlain.png"))
+                IO.Directory.Delete(folder, True)
+                Assert.False(b.print())
             End Using
         Finally
             Environment.CurrentDirectory = before
-            IO.Directory.Delete(folder, True)
+            If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         End Try
+    End Sub
+
+    <Fact>
+    Sub ResizeTextAndForeColorChangesReachTheirEvents()
+        Dim b As New MATRIXButton, raised As String = ""
+        AddHandler b.Resize, Sub() raised &= "Resize "
+        AddHandler b.TextChanged, Sub() raised &= "Text "
+        AddHandler b.ForeColorChanged, Sub() raised &= "ForeColor"
+        b.Width = 100 : b.Caption = "New" : b.ForeColor = Color.Red
+        Assert.Equal("Resize Text ForeColor", raised)
     End Sub
 
     <Fact>

@@ -187,7 +187,7 @@ Namespace Mytab
     End Property
     ''設定滑過度
     Private _Aalpha As Integer = 100
-    <Browsable(True), DefaultValue(150)> Public Property ActiveAlpha() As Integer
+    <Browsable(True), DefaultValue(100)> Public Property ActiveAlpha() As Integer
         Get
             Return _Aalpha
         End Get
@@ -216,7 +216,7 @@ Namespace Mytab
 
     ''設定按鈕是否顯示透明
     Private _Halpha As Integer = 100
-    <Browsable(True), DefaultValue(150)> Public Property HoverAlpha() As Integer
+    <Browsable(True), DefaultValue(100)> Public Property HoverAlpha() As Integer
         Get
             Return _Halpha
         End Get
@@ -257,12 +257,15 @@ Namespace Mytab
     End Sub
     ''自訂Paint事件 
     Public Function xpOnpaint(Optional ByVal e As System.Windows.Forms.PaintEventArgs = Nothing)
+        Dim g As Graphics = Nothing
         Try
             ' The window region is cut to the full-size shape path (index 1), so mouse hits and
             ' pixels outside the rounded, round or oval outline fall outside the control. It is
             ' applied only on the branch with no background picture.
-            Dim CloneRegion As Region = New Region(CreateGP2(1))
-            Dim g As Graphics
+            Dim CloneRegion As Region
+            Using shape As Drawing2D.GraphicsPath = CreateGP2(1)
+                CloneRegion = New Region(shape)
+            End Using
             ''不使用OnPaint時 
             Try
                 If e Is Nothing Then
@@ -302,6 +305,8 @@ Namespace Mytab
                         DrawStringToCenter(g, ControlPaint.Light(Me.ForeColor, 1))
                     End If
                 End If
+                img.Dispose()
+                CloneRegion.Dispose()
 
             Else
                 Me.Region = CloneRegion
@@ -384,9 +389,13 @@ Namespace Mytab
                                 g.FillRectangle(gb2, New Rectangle(0, Me.Height / 2, Me.Width, Me.Height / 2))
                                 ' The centre line width scales with height, for example 64 / 50 =
                                 ' 1.28 pixels.
-                                g.DrawLine(New Pen(TColor, Me.Height / 50), 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
+                                Using centreLine As New Pen(TColor, Me.Height / 50)
+                                    g.DrawLine(centreLine, 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
+                                End Using
                             Case Else
                         End Select
+                        gb.Dispose()
+                        If Not gb2 Is Nothing Then gb2.Dispose()
                     End If
                     If Me.Enabled Then
 
@@ -412,7 +421,9 @@ Namespace Mytab
                         Case xpBTNENUM.DOWNED
                     End Select
                     ''畫外邊方框
-                    g.DrawPath(New Pen(SystemColors.ControlDarkDark, 1), CreateGP2(0))
+                    Using outline As New Pen(SystemColors.ControlDarkDark, 1), outlinePath As Drawing2D.GraphicsPath = CreateGP2(0)
+                        g.DrawPath(outline, outlinePath)
+                    End Using
                     ''畫圖片
                     If _ViewImage And _image IsNot Nothing Then
 
@@ -420,6 +431,7 @@ Namespace Mytab
                         ' The icon is scaled to 16x16 and placed around the centre of the left end
                         ' cap, whose width is Oval_size. For a height of 64 it lands at (25, 25).
                         g.DrawImage(bImage2, New Rectangle(Oval_size() / 2 - 7, Me.Height / 2 - 7, 16, 16))
+                        bImage2.Dispose()
                     End If
 
 
@@ -431,6 +443,8 @@ Namespace Mytab
 
         Catch ex As Exception
 
+        Finally
+            If e Is Nothing And Not g Is Nothing Then g.Dispose()
         End Try
 
     End Function
@@ -451,6 +465,8 @@ Namespace Mytab
         parSF.Alignment = StringAlignment.Center
         parSF.LineAlignment = StringAlignment.Center
         Graphics.DrawString(parStrText, parFont, parBrush, parLayoutRectangle, parSF)
+        parBrush.Dispose()
+        parSF.Dispose()
     End Sub
     ''畫Active或滑過的顏色
     Public Function DrawCoverorActive(ByVal gp As Graphics, ByVal isCover As Boolean)
@@ -463,7 +479,9 @@ Namespace Mytab
             End If
             ' The 2-pixel outline sits 3 pixels in from the edge. For 176x64 it spans x 3-176 and
             ' y 3-64 before the pen width is applied.
-            .DrawRectangle(New Pen(Htemp, 2), New Rectangle(3, 3, Me.Width - 5, Me.Height - 5))
+            Using frame As New Pen(Htemp, 2)
+                .DrawRectangle(frame, New Rectangle(3, 3, Me.Width - 5, Me.Height - 5))
+            End Using
         End With
     End Function
 
@@ -499,7 +517,7 @@ Namespace Mytab
                     ' 112 and the caps cover 0-64 and 112-176. When Width < 2 * Height the caps
                     ' overlap.
                     Dim zerozero As Integer = Me.Width - Oval_size() * 2
-                    Path.AddArc(New Rectangle(1, 1, Oval_size(), Oval_size() - 2), 90, 180)
+                    Path.AddArc(New Rectangle(1, 1, Oval_size() - 2, Oval_size() - 2), 90, 180)
                     '1
                     Path.AddArc(New Rectangle(zerozero + Oval_size(), 1, Oval_size() - 2, Oval_size() - 2), 270, 180)
                     '2
@@ -570,11 +588,13 @@ Namespace Mytab
     End Sub
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        MyBase.OnResize(e)
         Me.Invalidate()
     End Sub
 
 
     Protected Overrides Sub OnForeColorChanged(ByVal e As EventArgs)
+        MyBase.OnForeColorChanged(e)
         Me.Invalidate()
     End Sub
 
@@ -606,6 +626,7 @@ Namespace Mytab
 
 
     Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+        MyBase.OnTextChanged(e)
         Caption = Text
         xpOnpaint()
     End Sub

@@ -75,15 +75,22 @@ Public Class MyPanel
             New Rectangle(0, 0, Me.Width, Me.Height), Me.BackColor, _
             System.Drawing.Color.Silver, 90, True)
             G.FillPath(BGB, PATH)
-            G.DrawPath(New Pen(Me._bordercolor, 1), PATH2)
+            Using border As New Pen(Me._bordercolor, 1)
+                G.DrawPath(border, PATH2)
+            End Using
 
             ' The second border is drawn only when Borderline is 2, after the fill so that it
             ' stays visible.
             If Me._BORDERLiNE = 2 Then
 
-                G.DrawPath(New Pen(Me._bordercolor2, 1), PATH)
+                Using border2 As New Pen(Me._bordercolor2, 1)
+                    G.DrawPath(border2, PATH)
+                End Using
 
             End If
+            BGB.Dispose()
+            PATH.Dispose()
+            PATH2.Dispose()
 
 
         Catch exp As Exception
@@ -101,7 +108,9 @@ Public Class MyPanel
 
             Me._bordercolor = Value
             ' Repaints at once instead of waiting for the next paint message.
-            Me.OnPaint(New PaintEventArgs(Me.CreateGraphics(), New Rectangle(0, 0, Me.Width, Me.Height)))
+            Using G As Graphics = Me.CreateGraphics()
+                Me.OnPaint(New PaintEventArgs(G, New Rectangle(0, 0, Me.Width, Me.Height)))
+            End Using
 
 
         End Set
@@ -115,7 +124,9 @@ Public Class MyPanel
 
 
             Me._bordercolor2 = Value
-            Me.OnPaint(New PaintEventArgs(Me.CreateGraphics(), New Rectangle(0, 0, Me.Width, Me.Height)))
+            Using G As Graphics = Me.CreateGraphics()
+                Me.OnPaint(New PaintEventArgs(G, New Rectangle(0, 0, Me.Width, Me.Height)))
+            End Using
 
         End Set
     End Property
@@ -128,7 +139,9 @@ Public Class MyPanel
             ' Values outside 1 to 2 are ignored, leaving the old value and skipping the repaint.
             If Value >= 1 And Value <= 2 Then
                 Me._BORDERLiNE = Value
-                Me.OnPaint(New PaintEventArgs(Me.CreateGraphics(), New Rectangle(0, 0, Me.Width, Me.Height)))
+                Using G As Graphics = Me.CreateGraphics()
+                    Me.OnPaint(New PaintEventArgs(G, New Rectangle(0, 0, Me.Width, Me.Height)))
+                End Using
             End If
         End Set
     End Property

@@ -211,7 +211,7 @@ Namespace Mytab
 		End Set
 		End Property
 
-		<Browsable(True), DefaultValue(150)> Property ActiveAlpha() As Integer
+		<Browsable(True), DefaultValue(100)> Property ActiveAlpha() As Integer
 		Get
 			Return _Aalpha
 		End Get
@@ -236,7 +236,7 @@ Namespace Mytab
 		End Set
 		End Property
 
-		<Browsable(True), DefaultValue(150)> Property HoverAlpha() As Integer
+		<Browsable(True), DefaultValue(100)> Property HoverAlpha() As Integer
 		Get
 			Return _Halpha
 		End Get
@@ -271,12 +271,15 @@ Namespace Mytab
 			xpOnpaint(e)
 		End Sub
 		Public Function xpOnpaint(Optional ByVal e As PaintEventArgs = Nothing)
+			Dim GR As Graphics = Nothing
 			Try
 				' The outer path (index 1) becomes the control's Region, so pixels outside the
 				' chosen shape are neither drawn nor hit by the mouse. The background-picture
 				' branch returns before the Region is set, so there the shape styles do not apply.
-				Dim myggp As New Region(CreateGP2(1))
-				Dim GR As Graphics
+				Dim myggp As Region
+				Using shape As GraphicsPath = CreateGP2(1)
+					myggp = New Region(shape)
+				End Using
 				Try
 					' Without PaintEventArgs the method draws straight onto the screen through
 					' CreateGraphics. This is how the mouse, focus and property handlers repaint
@@ -320,6 +323,8 @@ Namespace Mytab
 						End If
 
 					End If
+					flowerBMP.Dispose()
+					myggp.Dispose()
 					Exit Function
 				End If
 				Me.Region = myggp
@@ -397,8 +402,12 @@ Namespace Mytab
 								GR.FillRectangle(LBrush2, New Rectangle(0, Me.Height / 2, Me.Width, Me.Height / 2))
 								' The divider width scales with height, for example 64 / 50 = 1.28
 								' pixels.
-								GR.DrawLine(New Pen(LineColor, Me.Height / 50), 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
+								Using divider As New Pen(LineColor, Me.Height / 50)
+									GR.DrawLine(divider, 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
+								End Using
 						End Select
+						LBrush.Dispose()
+						If Not LBrush2 Is Nothing Then LBrush2.Dispose()
 					End If
 					If Me.Enabled = True Then
 						Select Case BTNSTATE
@@ -425,23 +434,30 @@ Namespace Mytab
 						Case xpBTNENUM.DOWNED
 					End Select
 
-					GR.DrawPath(New Pen(SystemColors.ControlDarkDark, 1), CreateGP2(0))
+					Using outline As New Pen(SystemColors.ControlDarkDark, 1), outlinePath As GraphicsPath = CreateGP2(0)
+						GR.DrawPath(outline, outlinePath)
+					End Using
 					If _ViewImage And Not _image Is Nothing Then
 						Dim bmpw As Size = New Size(16, 16)
 						Dim FlowerBMP As New Bitmap(_image, bmpw)
 						' The 16x16 icon sits near the centre of the left rounded end. For Height
 						' 64 its top-left corner is at x 25, y 25.
 						GR.DrawImage(FlowerBMP, New Rectangle(((Oval_size) / 2) - 7, (Me.Height / 2) - 7, 16, 16))
+						FlowerBMP.Dispose()
 					End If
 				Catch ex2 As Exception
 				End Try
 			Catch ex As System.Exception
+			Finally
+				If e Is Nothing And Not GR Is Nothing Then GR.Dispose()
 			End Try
 		End Function
 		Public Sub DrawStringToCenter(ByVal Graphics As Graphics, ByVal color As Color)
 			' NoWrap keeps the caption on one line, centred both ways. A caption longer than the
 			' control is cut at the edges.
-			Graphics.DrawString(Caption, Font, New SolidBrush(color), New RectangleF(0, 0, Me.Width, Me.Height), New StringFormat() With {.FormatFlags = StringFormatFlags.NoWrap, .Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center})
+			Using brush As New SolidBrush(color), format As New StringFormat() With {.FormatFlags = StringFormatFlags.NoWrap, .Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+				Graphics.DrawString(Caption, Font, brush, New RectangleF(0, 0, Me.Width, Me.Height), format)
+			End Using
 		End Sub
 
 		''' <summary>
@@ -459,6 +475,7 @@ Namespace Mytab
 				' A 2-pixel pen centred on this rectangle keeps the frame about 2 pixels inside
 				' the control edge.
 				gp.DrawRectangle(pen, New Rectangle(3, 3, Me.Width - 5, Me.Height - 5))
+				pen.Dispose()
 			End With
 		End Function
 		''' <summary>
@@ -484,7 +501,7 @@ Namespace Mytab
 						' lw + Oval_size equals Width - Height, so each end is a half circle of
 						' diameter Height. For 176x64 the right arc starts at x 112.
 						lw = Me.Width - (Oval_size() * 2)
-						myGP.AddArc(New Rectangle(1, 1, Oval_size, Oval_size - 2), 90, 180)
+						myGP.AddArc(New Rectangle(1, 1, Oval_size - 2, Oval_size - 2), 90, 180)
 						myGP.AddArc(New Rectangle(lw + Oval_size, 1, Oval_size - 2, Oval_size - 2), 270, 180)
 						myGP.CloseFigure()
 
@@ -544,10 +561,12 @@ Namespace Mytab
 			xpOnpaint()
 		End Sub
 		Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+			MyBase.OnResize(e)
 			Invalidate()
 		End Sub
 
 		Protected Overrides Sub OnForeColorChanged(ByVal e As System.EventArgs)
+			MyBase.OnForeColorChanged(e)
 			Invalidate()
 		End Sub
 
@@ -581,19 +600,25 @@ Namespace Mytab
 			End If
 		End Sub
 
-		Public Function print()
+		''' <summary>
+		''' Returns True once the PNG is saved, and False when it could not be written.
+		''' </summary>
+		Public Function print() As Boolean
 			Dim GR As Graphics
 			Try
 				GR = Me.CreateGraphics
 			Catch ex1 As Exception
 				Exit Function
 			End Try
-			Dim bmp As Image = New Bitmap(bimage, New Size(Me.Width, Me.Height))
-			Dim im As New Bitmap(Image)
-			' The colour of the top-left pixel becomes transparent everywhere in the image.
-			im.MakeTransparent(im.GetPixel(0, 0))
-			Image = im
-			GR.DrawImage(Image, CInt((Me.Width - Image.Width) / 2), CInt((Me.Height - Image.Height) / 2))
+			Dim bmp As Image = Nothing
+			If Not bimage Is Nothing Then bmp = New Bitmap(bimage, New Size(Me.Width, Me.Height))
+			If Not Image Is Nothing Then
+				Dim im As New Bitmap(Image)
+				' The colour of the top-left pixel becomes transparent everywhere in the image.
+				im.MakeTransparent(im.GetPixel(0, 0))
+				Image = im
+				GR.DrawImage(Image, CInt((Me.Width - Image.Width) / 2), CInt((Me.Height - Image.Height) / 2))
+			End If
 			'取得Graphics
 			Dim g2 As Graphics = GR
 			'写入为图片
@@ -611,14 +636,20 @@ Namespace Mytab
 
 			Try
 				bmp2.Save("D:\Belgelerim\Desktop\COOL SENDER 3.0\ToolBarPicassa" & Caption & ".png", System.Drawing.Imaging.ImageFormat.Png)
+				print = True
 			Catch ex2 As Exception
 
 			End Try
+			If Not bmp Is Nothing Then bmp.Dispose()
+			bmp2.Dispose()
+			g.Dispose()
+			GR.Dispose()
 		End Function
 		<DllImport("gdi32.dll", EntryPoint:="BitBlt", SetLastError:=True, CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
 		Private Shared Function BitBlt(ByVal pHdc As IntPtr, ByVal iX As Integer, ByVal iY As Integer, ByVal iWidth As Integer, ByVal iHeight As Integer, ByVal pHdcSource As IntPtr, ByVal iXSource As Integer, ByVal iYSource As Integer, ByVal dw As Integer) As Boolean
 		End Function
 		Protected Overrides Sub OnTextChanged(ByVal e As System.EventArgs)
+			MyBase.OnTextChanged(e)
 			' Setting Text to its current value raises no further TextChanged, so this assignment
 			' does not recurse.
 			Caption = Text
