@@ -201,7 +201,9 @@ Public Class CustomTabControl
 
         ' Fill Region
         e.Graphics.FillRectangle(activeColor, activeTab)
-        e.Graphics.DrawRectangle(New Pen(tab_cap_color2), activeTab)
+        Dim activeBorder As New Pen(tab_cap_color2)
+        e.Graphics.DrawRectangle(activeBorder, activeTab)
+        activeBorder.Dispose()
         activeColor.Dispose()
         Me.PaintTabText(e.Graphics, Me.SelectedIndex)
     End Sub
@@ -211,8 +213,8 @@ Public Class CustomTabControl
 
             'Colorful Designer Background
             Dim bBrush As LinearGradientBrush
-            bBrush = New LinearGradientBrush(Bounds, tab_cap_color1, tab_cap_color2, LinearGradientMode.Vertical)
-            pevent.Graphics.FillRectangle(bBrush, Bounds)
+            bBrush = New LinearGradientBrush(ClientRectangle, tab_cap_color1, tab_cap_color2, LinearGradientMode.Vertical)
+            pevent.Graphics.FillRectangle(bBrush, ClientRectangle)
             bBrush.Dispose()
         Else
             PaintTransparentBackground(pevent.Graphics, ClientRectangle)
@@ -226,8 +228,8 @@ Public Class CustomTabControl
         ' instead.
         If (Parent Is Nothing) Then
             Dim bBrush As LinearGradientBrush
-            bBrush = New LinearGradientBrush(Bounds, tab_cap_color1, tab_cap_color2, LinearGradientMode.Vertical)
-            g.FillRectangle(bBrush, Bounds)
+            bBrush = New LinearGradientBrush(ClientRectangle, tab_cap_color1, tab_cap_color2, LinearGradientMode.Vertical)
+            g.FillRectangle(bBrush, ClientRectangle)
             bBrush.Dispose()
             Return
         End If
@@ -266,6 +268,7 @@ Public Class CustomTabControl
 
         ' Image
         Me.PaintTabImage(e.Graphics, index)
+        path.Dispose()
 
     End Sub
 
@@ -279,6 +282,7 @@ Public Class CustomTabControl
 
             ' Draw Selected Tab
             If index = Me.SelectedIndex Then
+                background.Dispose()
                 background = New LinearGradientBrush(rect, tab_Sel_color1, tab_Sel_color2, LinearGradientMode.Vertical)
             End If
 
@@ -292,6 +296,7 @@ Public Class CustomTabControl
         Dim border As Pen = New Pen(tab_cap_color1)
 
         If index = Me.SelectedIndex Then
+            border.Dispose()
             border = New Pen(SystemColors.ActiveBorder)
         End If
 
@@ -360,6 +365,8 @@ Public Class CustomTabControl
         graph.DrawString(text, _
                          font, textBrush, _
                          newTextBounds, format)
+        format.Dispose()
+        If index = Me.SelectedIndex Then font.Dispose()
 
     End Sub
 

@@ -22,7 +22,9 @@ Public Class Mygroupbox
             _add = value
             ' Each setter paints at once through a new CreateGraphics surface instead of waiting
             ' for the next paint message.
-            OnPaint(New System.Windows.Forms.PaintEventArgs(Me.CreateGraphics, New Rectangle(0, 0, Me.Width, Me.Height)))
+            Using g As Graphics = Me.CreateGraphics
+                OnPaint(New System.Windows.Forms.PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+            End Using
         End Set
     End Property
     Public Property BorderColor() As Color
@@ -31,7 +33,9 @@ Public Class Mygroupbox
         End Get
         Set(ByVal value As Color)
             _bordercolor = value
-            OnPaint(New System.Windows.Forms.PaintEventArgs(Me.CreateGraphics, New Rectangle(0, 0, Me.Width, Me.Height)))
+            Using g As Graphics = Me.CreateGraphics
+                OnPaint(New System.Windows.Forms.PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+            End Using
         End Set
     End Property
     Public Property BorderColor2() As Color
@@ -40,7 +44,9 @@ Public Class Mygroupbox
         End Get
         Set(ByVal value As Color)
             _bordercolor2 = value
-            OnPaint(New System.Windows.Forms.PaintEventArgs(Me.CreateGraphics, New Rectangle(0, 0, Me.Width, Me.Height)))
+            Using g As Graphics = Me.CreateGraphics
+                OnPaint(New System.Windows.Forms.PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+            End Using
         End Set
     End Property
     Public Property Borderline() As Integer
@@ -52,7 +58,9 @@ Public Class Mygroupbox
             ' Only 1 or 2 are kept; any other value is dropped and the old one stays.
             If value >= 1 And value <= 2 Then
                 _BORDERLiNE = value
-                OnPaint(New System.Windows.Forms.PaintEventArgs(Me.CreateGraphics, New Rectangle(0, 0, Me.Width, Me.Height)))
+                Using g As Graphics = Me.CreateGraphics
+                    OnPaint(New System.Windows.Forms.PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+                End Using
             End If
 
         End Set
@@ -96,13 +104,20 @@ Public Class Mygroupbox
 
         End If
         g.FillPath(lgb, path)
-        g.DrawPath(New Pen(_bordercolor, 1), path2)
-        If _BORDERLiNE = 2 Then g.DrawPath(New Pen(_bordercolor2, 1), path)
+        Using border As New Pen(_bordercolor, 1), border2 As New Pen(_bordercolor2, 1)
+            g.DrawPath(border, path2)
+            If _BORDERLiNE = 2 Then g.DrawPath(border2, path)
+        End Using
         ' The caption strip is blanked before the text is drawn. Its width is only an estimate,
         ' e.g. 10 characters at size 9 give about 57 plus AdditionSpace 4, so 61 pixels, and its
         ' height is twice the font size.
-        g.FillRectangle(New SolidBrush(Me.BackColor), 10, 0, CInt(Me.Text.Length * (Me.Font.Size / 3.14 * 2) + _add), Me.Font.Size * 2)
-        g.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(10), 0)
+        Using strip As New SolidBrush(Me.BackColor), textBrush As New SolidBrush(Me.ForeColor)
+            g.FillRectangle(strip, 10, 0, CInt(Me.Text.Length * (Me.Font.Size / 3.14 * 2) + _add), Me.Font.Size * 2)
+            g.DrawString(Me.Text, Me.Font, textBrush, CInt(10), 0)
+        End Using
+        lgb.Dispose()
+        path.Dispose()
+        path2.Dispose()
     End Sub
 
 End Class

@@ -86,7 +86,10 @@ Public Class messagex
                     .pbttmm.Visible = True
                     .pbttmm.Refresh()
             End Select
-            Return .ShowDialog()
+            Dim result As DialogResult = .ShowDialog()
+            .image_box.Image.Dispose()
+            .Dispose()
+            Return result
         End With
     End Function
 
