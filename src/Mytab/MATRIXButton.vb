@@ -309,7 +309,9 @@ Namespace Mytab
                 CloneRegion.Dispose()
 
             Else
+                Dim oldRegion As Region = Me.Region
                 Me.Region = CloneRegion
+                If Not oldRegion Is Nothing Then oldRegion.Dispose()
                 g.Flush(Drawing2D.FlushIntention.Sync)
                 g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
                 g.SmoothingMode = Drawing2D.SmoothingMode.HighSpeed

@@ -327,7 +327,9 @@ Namespace Mytab
 					myggp.Dispose()
 					Exit Function
 				End If
+				Dim oldRegion As Region = Me.Region
 				Me.Region = myggp
+				If Not oldRegion Is Nothing Then oldRegion.Dispose()
 
 				GR.Flush(FlushIntention.Sync)
 				GR.CompositingQuality = CompositingQuality.HighSpeed
