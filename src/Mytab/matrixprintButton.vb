@@ -59,10 +59,7 @@ Namespace Mytab
 		Private _mousenormal2 As Color = Color.Silver
 		Private _mousedown2 As Color = Color.DarkGray ' 按下 
 		Private _mousedown1 As Color = Color.Silver
-		''' <summary>
-		''' This is the GDI SRCCOPY raster operation passed to BitBlt.
-		''' </summary>
-		Private Const SRC As Integer = &HCC0020
+		Private Const SRCCOPY As Integer = &HCC0020
 
 		'啟用屬性
 		<Browsable(True)> Public Enum VState
@@ -621,20 +618,17 @@ Namespace Mytab
 				Image = im
 				GR.DrawImage(Image, CInt((Me.Width - Image.Width) / 2), CInt((Me.Height - Image.Height) / 2))
 			End If
-			'取得Graphics
-			Dim g2 As Graphics = GR
 			'写入为图片
 			Dim bmp2 As New Bitmap(Me.Width, Me.Height)
 			Dim g As Graphics = Graphics.FromImage(bmp2)
-			Dim srchdc As IntPtr = g.GetHdc
-			Dim dsthdc As IntPtr = g2.GetHdc
-			' BitBlt takes the destination first. This call copies the control's on-screen pixels
-			' into bmp2.
-			BitBlt(srchdc, 0, 0, Me.Width, Me.Height, dsthdc, 0, 0, SRC)
+			Dim dsthdc As IntPtr = g.GetHdc
+			Dim srchdc As IntPtr = GR.GetHdc
+			' This call copies the control's on-screen pixels into bmp2.
+			BitBlt(dsthdc, 0, 0, Me.Width, Me.Height, srchdc, 0, 0, SRCCOPY)
 			' Both device contexts must be released before their Graphics objects are used again
 			' or bmp2 is saved.
-			g2.ReleaseHdc(dsthdc)
-			g.ReleaseHdc(srchdc)
+			GR.ReleaseHdc(srchdc)
+			g.ReleaseHdc(dsthdc)
 
 			Try
 				bmp2.Save("D:\Belgelerim\Desktop\COOL SENDER 3.0\ToolBarPicassa" & Caption & ".png", System.Drawing.Imaging.ImageFormat.Png)
