@@ -500,28 +500,28 @@ Namespace Mytab
         If index = 0 Then
             Select Case MyStyle ''如果樣式是xp
                 Case Style.Xp
-                    Dim conor As Integer = 5
+                    Dim corner As Integer = 5
                     ' Corner arcs of 5 pixels, added bottom-left, top-left, top-right,
                     ' bottom-right. CloseFigure joins them with straight edges.
-                    Path.AddArc(1, Me.Height - (conor + 1), conor, conor, 90, 90)
+                    Path.AddArc(1, Me.Height - (corner + 1), corner, corner, 90, 90)
                     '1
-                    Path.AddArc(1, 1, conor, conor, 180, 90)
+                    Path.AddArc(1, 1, corner, corner, 180, 90)
                     '2
-                    Path.AddArc(Me.Width - (conor + 1), 1, conor, conor, 270, 90)
+                    Path.AddArc(Me.Width - (corner + 1), 1, corner, corner, 270, 90)
                     '3
-                    Path.AddArc(Me.Width - (conor + 1), Me.Height - conor - 1, conor, conor, 0, 90)
+                    Path.AddArc(Me.Width - (corner + 1), Me.Height - corner - 1, corner, corner, 0, 90)
                     '4
                     Path.CloseFigure()
                 Case Style.Cricle ''如果樣式是圓球 
                     Path.AddEllipse(1, 1, Me.Width - 2, Me.Height - 2)
                 Case Style.OvalBar
-                    ' For 176x64, zerozero is 176 - 128 = 48, so the right cap starts at 48 + 64 =
+                    ' For 176x64, capGap is 176 - 128 = 48, so the right cap starts at 48 + 64 =
                     ' 112 and the caps cover 0-64 and 112-176. When Width < 2 * Height the caps
                     ' overlap.
-                    Dim zerozero As Integer = Me.Width - Oval_size() * 2
+                    Dim capGap As Integer = Me.Width - Oval_size() * 2
                     Path.AddArc(New Rectangle(1, 1, Oval_size() - 2, Oval_size() - 2), 90, 180)
                     '1
-                    Path.AddArc(New Rectangle(zerozero + Oval_size(), 1, Oval_size() - 2, Oval_size() - 2), 270, 180)
+                    Path.AddArc(New Rectangle(capGap + Oval_size(), 1, Oval_size() - 2, Oval_size() - 2), 270, 180)
                     '2
                     Path.CloseFigure()
                 Case Style.Rectangle ''如果樣式是方形 
@@ -530,23 +530,23 @@ Namespace Mytab
         ElseIf index = 1 Then ''內圈一
             Select Case MyStyle ''如果樣式是xp
                 Case Style.Xp
-                    Dim conor As Integer = 5
-                    Path.AddArc(0, Me.Height - (conor + 1), conor, conor, 90, 90)
+                    Dim corner As Integer = 5
+                    Path.AddArc(0, Me.Height - (corner + 1), corner, corner, 90, 90)
                     '1
-                    Path.AddArc(0, 0, conor, conor, 180, 90)
+                    Path.AddArc(0, 0, corner, corner, 180, 90)
                     '2
-                    Path.AddArc(Me.Width - conor, 0, conor, conor, 270, 90)
+                    Path.AddArc(Me.Width - corner, 0, corner, corner, 270, 90)
                     '3
-                    Path.AddArc(Me.Width - conor, Me.Height - conor, conor, conor, 0, 90)
+                    Path.AddArc(Me.Width - corner, Me.Height - corner, corner, corner, 0, 90)
                     '4
                     Path.CloseFigure()
                 Case Style.Cricle ''如果樣式是圓球 
                     Path.AddEllipse(0, 0, Me.Width, Me.Height)
                 Case Style.OvalBar
-                    Dim zerozero As Integer = Me.Width - Oval_size() * 2
+                    Dim capGap As Integer = Me.Width - Oval_size() * 2
                     Path.AddArc(New Rectangle(0, 0, Oval_size(), Oval_size()), 90, 180)
                     '1
-                    Path.AddArc(New Rectangle(zerozero + Oval_size(), 0, Oval_size(), Oval_size()), 270, 180)
+                    Path.AddArc(New Rectangle(capGap + Oval_size(), 0, Oval_size(), Oval_size()), 270, 180)
                     '2
                     Path.CloseFigure()
                 Case Style.Rectangle ''如果樣式是方形 

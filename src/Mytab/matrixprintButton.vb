@@ -484,24 +484,24 @@ Namespace Mytab
 		Function CreateGP2(ByVal index As Integer) As GraphicsPath
 
 			Dim myGP As New GraphicsPath(System.Drawing.Drawing2D.FillMode.Winding)
-			Dim myw As Integer, lw As Integer, rw As Integer, dw As Integer
+			Dim corner As Integer, capGap As Integer
 			If index = 0 Then
 				Select Case MyStyle
 					Case Style.Xp
-						myw = 5
-						myGP.AddArc(1, Me.Height - (myw + 1), myw, myw, 90, 90)
-						myGP.AddArc(1, 1, myw, myw, 180, 90)
-						myGP.AddArc(Me.Width - (myw + 1), 1, myw, myw, 270, 90)
-						myGP.AddArc(Me.Width - (myw + 1), Me.Height - myw - 1, myw, myw, 0, 90)
+						corner = 5
+						myGP.AddArc(1, Me.Height - (corner + 1), corner, corner, 90, 90)
+						myGP.AddArc(1, 1, corner, corner, 180, 90)
+						myGP.AddArc(Me.Width - (corner + 1), 1, corner, corner, 270, 90)
+						myGP.AddArc(Me.Width - (corner + 1), Me.Height - corner - 1, corner, corner, 0, 90)
 						myGP.CloseFigure()
 					Case Style.Cricle
 						myGP.AddEllipse(1, 1, Me.Width - 2, Me.Height - 2)
 					Case Style.OvalBar
-						' lw + Oval_size equals Width - Height, so each end is a half circle of
+						' capGap + Oval_size equals Width - Height, so each end is a half circle of
 						' diameter Height. For 176x64 the right arc starts at x 112.
-						lw = Me.Width - (Oval_size() * 2)
+						capGap = Me.Width - (Oval_size() * 2)
 						myGP.AddArc(New Rectangle(1, 1, Oval_size - 2, Oval_size - 2), 90, 180)
-						myGP.AddArc(New Rectangle(lw + Oval_size, 1, Oval_size - 2, Oval_size - 2), 270, 180)
+						myGP.AddArc(New Rectangle(capGap + Oval_size, 1, Oval_size - 2, Oval_size - 2), 270, 180)
 						myGP.CloseFigure()
 
 					Case Style.Rectangle
@@ -511,18 +511,18 @@ Namespace Mytab
 			ElseIf index = 1 Then
 				Select Case MyStyle
 					Case Style.Xp
-						rw = 5
-						myGP.AddArc(0, Me.Height - (rw + 1), rw, rw, 90, 90)
-						myGP.AddArc(0, 0, rw, rw, 180, 90)
-						myGP.AddArc(Me.Width - rw, 0, rw, rw, 270, 90)
-						myGP.AddArc(Me.Width - rw, Me.Height - rw, rw, rw, 0, 90)
+						corner = 5
+						myGP.AddArc(0, Me.Height - (corner + 1), corner, corner, 90, 90)
+						myGP.AddArc(0, 0, corner, corner, 180, 90)
+						myGP.AddArc(Me.Width - corner, 0, corner, corner, 270, 90)
+						myGP.AddArc(Me.Width - corner, Me.Height - corner, corner, corner, 0, 90)
 						myGP.CloseFigure()
 					Case Style.Cricle
 						myGP.AddEllipse(0, 0, Me.Width, Me.Height)
 					Case Style.OvalBar
-						dw = Me.Width - (Oval_size() * 2)
+						capGap = Me.Width - (Oval_size() * 2)
 						myGP.AddArc(New Rectangle(0, 0, Oval_size, Oval_size), 90, 180)
-						myGP.AddArc(New Rectangle(dw + Oval_size, 0, Oval_size, Oval_size), 270, 180)
+						myGP.AddArc(New Rectangle(capGap + Oval_size, 0, Oval_size, Oval_size), 270, 180)
 						myGP.CloseFigure()
 					Case Style.Rectangle
 						myGP.AddRectangle(New Rectangle(0, 0, Me.Width, Me.Height))
