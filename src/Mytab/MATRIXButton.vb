@@ -262,9 +262,9 @@ Namespace Mytab
             ' The window region is cut to the full-size shape path (index 1), so mouse hits and
             ' pixels outside the rounded, round or oval outline fall outside the control. It is
             ' applied only on the branch with no background picture.
-            Dim CloneRegion As Region
+            Dim shapeRegion As Region
             Using shape As Drawing2D.GraphicsPath = CreateGP2(1)
-                CloneRegion = New Region(shape)
+                shapeRegion = New Region(shape)
             End Using
             ''不使用OnPaint時 
             Try
@@ -306,11 +306,11 @@ Namespace Mytab
                     End If
                 End If
                 img.Dispose()
-                CloneRegion.Dispose()
+                shapeRegion.Dispose()
 
             Else
                 Dim oldRegion As Region = Me.Region
-                Me.Region = CloneRegion
+                Me.Region = shapeRegion
                 If Not oldRegion Is Nothing Then oldRegion.Dispose()
                 g.Flush(Drawing2D.FlushIntention.Sync)
                 g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
@@ -429,11 +429,11 @@ Namespace Mytab
                     ''畫圖片
                     If _ViewImage And _image IsNot Nothing Then
 
-                        Dim bImage2 As Bitmap = New Bitmap(_image, New Size(16, 16))
+                        Dim iconBmp As Bitmap = New Bitmap(_image, New Size(16, 16))
                         ' The icon is scaled to 16x16 and placed around the centre of the left end
                         ' cap, whose width is Oval_size. For a height of 64 it lands at (25, 25).
-                        g.DrawImage(bImage2, New Rectangle(Oval_size() / 2 - 7, Me.Height / 2 - 7, 16, 16))
-                        bImage2.Dispose()
+                        g.DrawImage(iconBmp, New Rectangle(Oval_size() / 2 - 7, Me.Height / 2 - 7, 16, 16))
+                        iconBmp.Dispose()
                     End If
 
 

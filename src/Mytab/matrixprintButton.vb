@@ -273,9 +273,9 @@ Namespace Mytab
 				' The outer path (index 1) becomes the control's Region, so pixels outside the
 				' chosen shape are neither drawn nor hit by the mouse. The background-picture
 				' branch returns before the Region is set, so there the shape styles do not apply.
-				Dim myggp As Region
+				Dim shapeRegion As Region
 				Using shape As GraphicsPath = CreateGP2(1)
-					myggp = New Region(shape)
+					shapeRegion = New Region(shape)
 				End Using
 				Try
 					' Without PaintEventArgs the method draws straight onto the screen through
@@ -296,15 +296,15 @@ Namespace Mytab
 				' The caption appears only when AutoScroll is True.
 				If Not bimage Is Nothing Then
 					Me.BackColor = Color.Transparent
-					Dim flowerBMP As New Bitmap(bimage, New Size(Me.Width, Me.Height))
+					Dim img As New Bitmap(bimage, New Size(Me.Width, Me.Height))
 					If Me.Enabled = True Then
 						Select Case BTNSTATE
 							Case xpBTNENUM.Normal
-								GR.DrawImage(flowerBMP, New Rectangle(0, 0, Me.Width, Me.Height))
+								GR.DrawImage(img, New Rectangle(0, 0, Me.Width, Me.Height))
 
 							Case xpBTNENUM.MOVING
 							Case xpBTNENUM.DOWNED
-								ControlPaint.DrawImageDisabled(GR, flowerBMP, 0, 0, Color.Transparent)
+								ControlPaint.DrawImageDisabled(GR, img, 0, 0, Color.Transparent)
 							Case Else
 
 						End Select
@@ -313,19 +313,19 @@ Namespace Mytab
 						End If
 
 					Else
-						ControlPaint.DrawImageDisabled(GR, flowerBMP, 0, 0, Color.Transparent)
+						ControlPaint.DrawImageDisabled(GR, img, 0, 0, Color.Transparent)
 
 						If Me.AutoScroll = True Then
 							DrawStringToCenter(GR, ControlPaint.Light(Me.ForeColor, 1))
 						End If
 
 					End If
-					flowerBMP.Dispose()
-					myggp.Dispose()
+					img.Dispose()
+					shapeRegion.Dispose()
 					Exit Function
 				End If
 				Dim oldRegion As Region = Me.Region
-				Me.Region = myggp
+				Me.Region = shapeRegion
 				If Not oldRegion Is Nothing Then oldRegion.Dispose()
 
 				GR.Flush(FlushIntention.Sync)
@@ -437,12 +437,11 @@ Namespace Mytab
 						GR.DrawPath(outline, outlinePath)
 					End Using
 					If _ViewImage And Not _image Is Nothing Then
-						Dim bmpw As Size = New Size(16, 16)
-						Dim FlowerBMP As New Bitmap(_image, bmpw)
+						Dim iconBmp As New Bitmap(_image, New Size(16, 16))
 						' The 16x16 icon sits near the centre of the left rounded end. For Height
 						' 64 its top-left corner is at x 25, y 25.
-						GR.DrawImage(FlowerBMP, New Rectangle(((Oval_size) / 2) - 7, (Me.Height / 2) - 7, 16, 16))
-						FlowerBMP.Dispose()
+						GR.DrawImage(iconBmp, New Rectangle(((Oval_size) / 2) - 7, (Me.Height / 2) - 7, 16, 16))
+						iconBmp.Dispose()
 					End If
 				Catch ex2 As Exception
 				End Try
