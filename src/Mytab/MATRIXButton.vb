@@ -458,17 +458,14 @@ Namespace Mytab
     ''' </summary>
     Public Sub DrawStringToCenter(ByVal Graphics As System.Drawing.Graphics, ByVal color As Color)
         ''反鋸齒的文字方法 
-        Dim parStrText As String = Me.Caption
-        Dim parFont As Font = Me.Font
-        Dim parBrush As SolidBrush = New SolidBrush(color)
-        Dim parLayoutRectangle As RectangleF = New RectangleF(0, 0, Me.Width, Me.Height)
-        Dim parSF As StringFormat = New StringFormat
-        parSF.FormatFlags = StringFormatFlags.NoWrap
-        parSF.Alignment = StringAlignment.Center
-        parSF.LineAlignment = StringAlignment.Center
-        Graphics.DrawString(parStrText, parFont, parBrush, parLayoutRectangle, parSF)
-        parBrush.Dispose()
-        parSF.Dispose()
+        Dim brush As SolidBrush = New SolidBrush(color)
+        Dim format As StringFormat = New StringFormat
+        format.FormatFlags = StringFormatFlags.NoWrap
+        format.Alignment = StringAlignment.Center
+        format.LineAlignment = StringAlignment.Center
+        Graphics.DrawString(Me.Caption, Me.Font, brush, New RectangleF(0, 0, Me.Width, Me.Height), format)
+        brush.Dispose()
+        format.Dispose()
     End Sub
     ''畫Active或滑過的顏色
     Public Function DrawCoverorActive(ByVal gp As Graphics, ByVal isCover As Boolean)
