@@ -6,7 +6,7 @@ Imports System.Drawing.Imaging
 Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Namespace Mytab
-#Region " MATRIXButton "
+#Region " matrixprintButton "
 
 	<Description("MATRIX Button Control")> _
 	<ToolboxBitmap(GetType(System.Windows.Forms.Button))> _
@@ -16,11 +16,11 @@ Namespace Mytab
 		Public Sub New()
 
 			Text = Me.Name
-			SetStyle(ControlStyles.DoubleBuffer, True) '設定控件，使用雙緩衝 2-1
-			SetStyle(ControlStyles.AllPaintingInWmPaint, False) ' 2-2
-			SetStyle(ControlStyles.ResizeRedraw, True) ' 2-3
-			SetStyle(ControlStyles.UserPaint, True) ' 2-4
-			SetStyle(ControlStyles.SupportsTransparentBackColor, True) ' 2-5
+			SetStyle(ControlStyles.DoubleBuffer, True) '設定控件，使用雙緩衝
+			SetStyle(ControlStyles.AllPaintingInWmPaint, False)
+			SetStyle(ControlStyles.ResizeRedraw, True)
+			SetStyle(ControlStyles.UserPaint, True)
+			SetStyle(ControlStyles.SupportsTransparentBackColor, True)
 			'This call is required by the Windows Form Designer.
 			InitializeComponent()
 			'ControlStyles.User Paint：控件自行繪製，不是由作業系統繪製
