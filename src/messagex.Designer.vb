@@ -26,10 +26,10 @@ Partial Class messagex
         Me.pbthayir = New System.Windows.Forms.PictureBox
         Me.pbttmm = New System.Windows.Forms.PictureBox
         Me.label1 = New System.Windows.Forms.Label
-        Me.pictureBox1 = New System.Windows.Forms.Panel
+        Me.buttonPanel = New System.Windows.Forms.Panel
         Me.pictureBox2 = New System.Windows.Forms.PictureBox
         Me.Button1 = New System.Windows.Forms.Button
-        Me.pictureBox1.SuspendLayout()
+        Me.buttonPanel.SuspendLayout()
         Me.SuspendLayout()
         '
         'image_box
@@ -86,15 +86,15 @@ Partial Class messagex
         Me.label1.TabIndex = 24
         Me.label1.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
-        'pictureBox1
+        'buttonPanel
         '
-        Me.pictureBox1.Controls.Add(Me.pbttmm)
-        Me.pictureBox1.Controls.Add(Me.pbtevet)
-        Me.pictureBox1.Controls.Add(Me.pbthayir)
-        Me.pictureBox1.Location = New System.Drawing.Point(6, 6)
-        Me.pictureBox1.Name = "pictureBox1"
-        Me.pictureBox1.Size = New System.Drawing.Size(214, 74)
-        Me.pictureBox1.TabIndex = 25
+        Me.buttonPanel.Controls.Add(Me.pbttmm)
+        Me.buttonPanel.Controls.Add(Me.pbtevet)
+        Me.buttonPanel.Controls.Add(Me.pbthayir)
+        Me.buttonPanel.Location = New System.Drawing.Point(6, 6)
+        Me.buttonPanel.Name = "buttonPanel"
+        Me.buttonPanel.Size = New System.Drawing.Size(214, 74)
+        Me.buttonPanel.TabIndex = 25
         '
         'pictureBox2
         '
@@ -124,7 +124,7 @@ Partial Class messagex
         Me.Controls.Add(Me.image_box)
         Me.Controls.Add(Me.label1)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.pictureBox1)
+        Me.Controls.Add(Me.buttonPanel)
         Me.Controls.Add(Me.pictureBox2)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
@@ -134,14 +134,14 @@ Partial Class messagex
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "messagex"
-        Me.pictureBox1.ResumeLayout(False)
+        Me.buttonPanel.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
     Friend WithEvents pbtevet As System.Windows.Forms.PictureBox
     Friend WithEvents pbttmm As System.Windows.Forms.PictureBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents pictureBox1 As System.Windows.Forms.Panel
+    Friend WithEvents buttonPanel As System.Windows.Forms.Panel
     Friend WithEvents label1 As System.Windows.Forms.Label
     Friend WithEvents pbthayir As System.Windows.Forms.PictureBox
     Friend WithEvents pictureBox2 As System.Windows.Forms.PictureBox

@@ -69,9 +69,9 @@ Public Class messagex
             .pictureBox2.Width = .ClientSize.Width - 8
             .pictureBox2.Height = .ClientSize.Height - 8
             .pictureBox2.Refresh()
-            .pictureBox1.Width = .ClientSize.Width - 12
-            .pictureBox1.Height = .ClientSize.Height - 12
-            .pictureBox1.Refresh()
+            .buttonPanel.Width = .ClientSize.Width - 12
+            .buttonPanel.Height = .ClientSize.Height - 12
+            .buttonPanel.Refresh()
 
             Select Case buttons
                 Case MessageBoxButtons.OK
