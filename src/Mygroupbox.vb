@@ -113,7 +113,7 @@ Public Class Mygroupbox
         ' height is twice the font size.
         Using strip As New SolidBrush(Me.BackColor), textBrush As New SolidBrush(Me.ForeColor)
             g.FillRectangle(strip, 10, 0, CInt(Me.Text.Length * (Me.Font.Size / 3.14 * 2) + _add), Me.Font.Size * 2)
-            g.DrawString(Me.Text, Me.Font, textBrush, CInt(10), 0)
+            g.DrawString(Me.Text, Me.Font, textBrush, 10, 0)
         End Using
         lgb.Dispose()
         path.Dispose()
