@@ -22,8 +22,6 @@ Public Class MATRIXpopup
             .Label2.Text = text
             .Show()
             .Hide()
-            Dim i As Integer = 0
-            i = .Label2.Width + .PictureBox2.Width + 24
             .Size = New Size(249, 31)
             Dim x As Integer = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width() - .Width() - 2
 
