@@ -608,8 +608,6 @@ Namespace Mytab
 			Catch ex1 As Exception
 				Exit Function
 			End Try
-			Dim bmp As Image = Nothing
-			If Not bimage Is Nothing Then bmp = New Bitmap(bimage, New Size(Me.Width, Me.Height))
 			If Not Image Is Nothing Then
 				Dim im As New Bitmap(Image)
 				' The colour of the top-left pixel becomes transparent everywhere in the image.
@@ -635,7 +633,6 @@ Namespace Mytab
 			Catch ex2 As Exception
 
 			End Try
-			If Not bmp Is Nothing Then bmp.Dispose()
 			bmp2.Dispose()
 			g.Dispose()
 			GR.Dispose()
