@@ -577,7 +577,7 @@ Namespace Mytab
 			xpOnpaint()
 		End Sub
 
-		Private Sub MATRIXButton_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		Private Sub matrixprintButton_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 			'建立异常
 			Try
 				Dim int As Short
@@ -647,7 +647,7 @@ Namespace Mytab
 			Caption = Text
 			xpOnpaint()
 		End Sub
-		Private Sub MATRIXButton_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.EnabledChanged
+		Private Sub matrixprintButton_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.EnabledChanged
 			' A disabled control shows no focus frame, and when it is enabled again the frame
 			' stays off until the next Enter.
 			MeActive = False
