@@ -147,24 +147,24 @@ Namespace Mytab
         Set(ByVal Value As Image)
             ''如果 image != null 
             If Not Value Is Nothing Then
-                Dim W_ As Integer
-                Dim H_ As Integer
-                W_ = Value.Width
-                H_ = Value.Height
+                Dim bmpw As Integer
+                Dim bmph As Integer
+                bmpw = Value.Width
+                bmph = Value.Height
 
                 ''如果圖片大於按鈕文字部分
                 If Value.Width > Me.Width Or Value.Height > Me.Height Then
                     If Value.Width > Me.Width Then
-                        W_ = Me.Width
+                        bmpw = Me.Width
                     End If
 
                     If Value.Height > Me.Height Then
-                        H_ = Me.Height
+                        bmph = Me.Height
                     End If
 
                     ' Each axis is capped separately, so the aspect ratio is not kept. For
                     ' example, a 200x40 picture on a 176x64 button becomes 176x40 in a new Bitmap.
-                    _image = New Bitmap(Value, New Size(W_, H_))
+                    _image = New Bitmap(Value, New Size(bmpw, bmph))
                 Else
                     _image = Value
                 End If
@@ -322,7 +322,7 @@ Namespace Mytab
                     If Me.Enabled = False Then BTNSTATE = xpBTNENUM.Normal
                     Dim gb As Drawing2D.LinearGradientBrush
                     Dim gb2 As Drawing2D.LinearGradientBrush
-                    Dim TColor As Color
+                    Dim LineColor As Color
                     ''繪圖
                     Select Case _ViewState
                         Case VState.Tip1
@@ -365,16 +365,16 @@ Namespace Mytab
                                     ' each other at the centre line.
                                     gb = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), ColorTemp1, ColorTemp2, 90, True)
                                     gb2 = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), Movenormal2, Movenormal1, 90, True)
-                                    TColor = Movenormal2
+                                    LineColor = Movenormal2
 
                                 Case xpBTNENUM.MOVING  ''當滑過時
                                     gb = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), _mousemove1, _mousemove2, 90, True)
                                     gb2 = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), _mousemove2, _mousemove1, 90, True)
-                                    TColor = _mousemove2
+                                    LineColor = _mousemove2
                                 Case xpBTNENUM.DOWNED  ''當照下時
                                     gb = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), _mousedown1, _mousedown2, 90, True)
                                     gb2 = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), _mousedown2, _mousedown1, 90, True)
-                                    TColor = _mousedown2
+                                    LineColor = _mousedown2
                             End Select
 
                     End Select
@@ -391,7 +391,7 @@ Namespace Mytab
                                 g.FillRectangle(gb2, New Rectangle(0, Me.Height / 2, Me.Width, Me.Height / 2))
                                 ' The centre line width scales with height, for example 64 / 50 =
                                 ' 1.28 pixels.
-                                Using centreLine As New Pen(TColor, Me.Height / 50)
+                                Using centreLine As New Pen(LineColor, Me.Height / 50)
                                     g.DrawLine(centreLine, 0, CSng(Me.Height / 2), Me.Width, CSng(Me.Height / 2))
                                 End Using
                             Case Else
