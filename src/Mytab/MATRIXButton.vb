@@ -470,15 +470,15 @@ Namespace Mytab
     ''畫Active或滑過的顏色
     Public Function DrawCoverorActive(ByVal gp As Graphics, ByVal isCover As Boolean)
         With gp
-            Dim Htemp As Color
+            Dim frameColor As Color
             If isCover Then
-                Htemp = Color.FromArgb(_Halpha, _Hcover)
+                frameColor = Color.FromArgb(_Halpha, _Hcover)
             Else
-                Htemp = Color.FromArgb(_Aalpha, _Acover)
+                frameColor = Color.FromArgb(_Aalpha, _Acover)
             End If
             ' The 2-pixel outline sits 3 pixels in from the edge. For 176x64 it spans x 3-176 and
             ' y 3-64 before the pen width is applied.
-            Using frame As New Pen(Htemp, 2)
+            Using frame As New Pen(frameColor, 2)
                 .DrawRectangle(frame, New Rectangle(3, 3, Me.Width - 5, Me.Height - 5))
             End Using
         End With

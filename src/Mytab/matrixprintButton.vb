@@ -463,13 +463,13 @@ Namespace Mytab
 		''' </summary>
 		Public Function DrawCoverorActive(ByVal gp As Graphics, ByVal isCover As Boolean)
 			With gp
-				Dim co As Color
+				Dim frameColor As Color
 				If isCover Then
-					co = Color.FromArgb(_Halpha, _Hcover)
+					frameColor = Color.FromArgb(_Halpha, _Hcover)
 				Else
-					co = Color.FromArgb(_Aalpha, _Acover)
+					frameColor = Color.FromArgb(_Aalpha, _Acover)
 				End If
-				Dim pen As New Pen(co, 2)
+				Dim pen As New Pen(frameColor, 2)
 				' A 2-pixel pen centred on this rectangle keeps the frame about 2 pixels inside
 				' the control edge.
 				gp.DrawRectangle(pen, New Rectangle(3, 3, Me.Width - 5, Me.Height - 5))
