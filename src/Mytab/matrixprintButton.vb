@@ -347,15 +347,15 @@ Namespace Mytab
 						Case VState.Tip1 '漸變開始
 							Select Case BTNSTATE
 							Case xpBTNENUM.Normal
-								Dim mvc1 As Color
-								Dim mvc2 As Color
-								mvc1 = Movenormal1
-								mvc2 = Movenormal2
+								Dim ColorTemp1 As Color
+								Dim ColorTemp2 As Color
+								ColorTemp1 = Movenormal1
+								ColorTemp2 = Movenormal2
 								If Me.Enabled = False Then
-									mvc1 = Color.FromArgb(100, Movenormal1)
-									mvc2 = Color.FromArgb(100, Movenormal2)
+									ColorTemp1 = Color.FromArgb(100, Movenormal1)
+									ColorTemp2 = Color.FromArgb(100, Movenormal2)
 								End If
-								LBrush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), mvc1, mvc2, 90, True)
+								LBrush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), ColorTemp1, ColorTemp2, 90, True)
 							Case xpBTNENUM.MOVING
 								LBrush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), _mousemove1, _mousemove2, 90, True)
 							Case xpBTNENUM.DOWNED
@@ -364,18 +364,18 @@ Namespace Mytab
 						Case VState.Tip2 '雙色         
 							Select Case BTNSTATE
 							Case xpBTNENUM.Normal
-								Dim tipcl1 As Color
-								Dim tipcl2 As Color
-								tipcl1 = Movenormal1
-								tipcl2 = Movenormal2
+								Dim ColorTemp1 As Color
+								Dim ColorTemp2 As Color
+								ColorTemp1 = Movenormal1
+								ColorTemp2 = Movenormal2
 								If Me.Enabled = False Then
-									tipcl1 = Color.FromArgb(100, Movenormal1)
-									tipcl2 = Color.FromArgb(100, Movenormal2)
+									ColorTemp1 = Color.FromArgb(100, Movenormal1)
+									ColorTemp2 = Color.FromArgb(100, Movenormal2)
 								End If
 								' Height / 2 is rounded to an Integer by the Rectangle
 								' constructor. For Height 64 this gives two 32-pixel bands at y 0
 								' and y 32.
-								LBrush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), tipcl1, tipcl2, 90, True)
+								LBrush = New LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height / 2), ColorTemp1, ColorTemp2, 90, True)
 								' This brush is defined on the top half. A LinearGradientBrush
 								' tiles by default, so when it fills the lower band it runs
 								' Movenormal2 to Movenormal1, mirroring the top band.
